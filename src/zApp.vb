@@ -24,7 +24,7 @@ Class zApp
 
         Dim s As String
 
-        s = Assembly.GetExecutingAssembly.Location
+        s = Assembly.GetExecutingAssembly.Location.Replace("/", "\")
 
         Dim i As Long
 
