@@ -1,0 +1,135 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports com.lornedex.uVMStudio
+Imports LornedexDebugger
+Imports Xunit
+
+' The tests share the program's Shared state (zApp) and the window system: they run one at a time.
+<CollectionDefinition("uVM")>
+Public Class UvmCollection
+    Implements ICollectionFixture(Of SavedSettings)
+End Class
+
+' Sets the user's saved settings aside while the tests run, and puts them back after.
+Public Class SavedSettings
+    Implements IDisposable
+    Private ReadOnly saved As String = GetSetting("uVMStudio", "options", "options")
+
+    Public Sub New()
+        Forget()
+    End Sub
+
+    Public Shared Sub Forget()
+        Try
+            DeleteSetting("uVMStudio")
+        Catch
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Forget()
+        If saved <> "" Then SaveSetting("uVMStudio", "options", "options", saved)
+    End Sub
+End Class
+
+Friend Module Ui
+    Public ReadOnly Example As String = zApp.AppPath() & "\..\stubs\example\blink.uvm"
+
+    ' The main window as Main starts it.
+    Public Function OpenWindow(ByVal package As String) As Form2
+        Dim f As New Form2
+        f.setStartupPackage(package)
+        f.Show()
+        Return f
+    End Function
+
+    ' The window on the example, its link to the uVM being the file COM7, which the test fills.
+    Public Function OpenOnFile() As Form2
+        File.WriteAllBytes("COM7", New Byte() {})
+        Dim f As Form2 = OpenWindow(Example)
+        zApp.debugger.wire.openComm(57600, 7)
+        Return f
+    End Function
+
+    ' Bytes arriving from the uVM, on the file that stands as COM7.
+    Public Sub Arrive(ByVal ParamArray bytes() As Byte)
+        Using s As New FileStream("COM7", FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
+            s.Write(bytes, 0, bytes.Length)
+        End Using
+    End Sub
+
+    ' Clicks a toolbar button as the mouse does.
+    Public Sub Click(ByVal f As Form2, ByVal button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
+    Public Function Lines(ByVal f As Form2) As ListBox
+        Return CType(f.JSourceEditor1.Controls(0), ListBox)
+    End Function
+
+    ' A source line as the editor shows it: breakpoint mark, current-line mark, number, text.
+    Public Function Line(ByVal f As Form2, ByVal n As Integer) As String
+        Return CStr(Lines(f).Items(n - 1))
+    End Function
+
+    ' Selects the line and presses F9.
+    Public Sub ToggleBreakPoint(ByVal f As Form2, ByVal n As Integer)
+        Lines(f).SelectedIndex = n - 1
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Lines(f), New Object() {New KeyEventArgs(Keys.F9)})
+    End Sub
+
+    ' A tree's node texts, each followed by its children in brackets.
+    Public Function Texts(ByVal tree As Control) As String
+        Return Texts(CType(tree, TreeView).Nodes)
+    End Function
+
+    Private Function Texts(ByVal nodes As TreeNodeCollection) As String
+        Dim s As String = ""
+        For Each n As TreeNode In nodes
+            s &= n.Text & "(" & Texts(n.Nodes) & ")"
+        Next
+        Return s
+    End Function
+
+    ' Runs socat with the link COM<port> in the working folder as its first end.
+    Public Function Socat(ByVal port As Integer, ByVal other As String) As Process
+        File.Delete("COM" & port)
+        Dim p As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=COM" & port & " " & other) With {.UseShellExecute = False})
+        WaitFor(Function() File.Exists("COM" & port))
+        Return p
+    End Function
+
+    ' A socat pty pair: the program's COM<port> and the far end COM6, opened here.
+    Public Function FarEnd(ByVal port As Integer, ByRef link As Process) As rs232
+        link = Socat(port, "pty,raw,echo=0,link=COM6")
+        WaitFor(Function() File.Exists("COM6"))
+        Dim far As New rs232
+        far.Open(6, 57600, 8, rs232.DataParity.Parity_None, rs232.DataStopBit.StopBit_1, 0)
+        Return far
+    End Function
+
+    ' Reads at the far end until the text received ends with last.
+    Public Function ReadUntil(ByVal far As rs232, ByVal last As String) As String
+        Dim s As String = ""
+        WaitFor(Function()
+                    Dim n As Integer = far.Read(0)
+                    s &= System.Text.Encoding.ASCII.GetString(far.InputStream, 0, n)
+                    Return s.EndsWith(last)
+                End Function)
+        Return s
+    End Function
+
+    ' Polls the link as the window's timer does until the condition holds, for 10 seconds at most.
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(10)
+        While Not condition()
+            Assert.True(Date.Now < deadline, "timed out")
+            Thread.Sleep(20)
+            If zApp.debugger IsNot Nothing AndAlso zApp.debugger.wire IsNot Nothing Then zApp.debugger.wire.pollTick()
+            Application.DoEvents()
+        End While
+    End Sub
+End Module

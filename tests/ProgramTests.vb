@@ -1,0 +1,116 @@
+Imports System.Diagnostics
+Imports System.Windows.Forms
+Imports com.lornedex.uVMStudio
+Imports LornedexDebugger
+Imports Xunit
+
+' The main window's jobs, through Form2 and the parts it joins.
+<Collection("uVM")>
+Public Class ProgramTests
+
+    <Fact>
+    Public Sub StartOpensThePackageNamedAndChoosingAClassOpensItsSource()
+        Dim f As Form2 = OpenWindow(Example)
+        Assert.Equal("uVMStudio [" & Example & "]", f.Text)
+        Assert.Equal("demo(Blink()Outer()Outer$Inner())", Texts(f.JProject1.Controls(0)))
+        Assert.EndsWith("Blink.java", f.JSourceEditor1.filename)
+        Assert.Equal("      7          while (true) {", Line(f, 7))
+        CType(f.JProject1.Controls(0), TreeView).SelectedNode = CType(f.JProject1.Controls(0), TreeView).Nodes(0).Nodes(1)
+        Assert.EndsWith("Outer.java", f.JSourceEditor1.filename)
+        Assert.Equal("     14                  Thread.yield();", Line(f, 14))
+        f.Close()
+
+        f = OpenWindow("missing.uvm")
+        Assert.Equal("", Texts(f.JProject1.Controls(0)))
+        Assert.Equal(0, Lines(f).Items.Count)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAPackageOpensTheLinkAndAsksForTheStoredBreakpoints()
+        Dim link As Process = Nothing
+        Dim far As rs232 = FarEnd(5, link)
+        Dim f As Form2 = OpenWindow("")
+        Assert.True(f.OpenDebugPackage(Example))
+        Assert.Equal("g", ReadUntil(far, "g"))
+        link.Kill()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ToggledBreakPointGoesToTheUvmWhereTheLineHasCode()
+        Dim link As Process = Nothing
+        Dim far As rs232 = FarEnd(5, link)
+        Dim f As Form2 = OpenWindow(Example)
+        ToggleBreakPoint(f, 3)
+        ToggleBreakPoint(f, 8)
+        Assert.StartsWith("*     8", Line(f, 8))
+        ToggleBreakPoint(f, 8)
+        Assert.StartsWith("      8", Line(f, 8))
+        Assert.Equal("g24a24d", ReadUntil(far, "24d"))
+        link.Kill()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StopInAnInnerClassShowsTheLineInTheOuterSource()
+        Dim f As Form2 = OpenOnFile()
+        Arrive(&H7E, 0, 5, 1, AscW("7"), AscW("2"), &H7E)
+        WaitFor(Function() f.JSourceEditor1.filename.EndsWith("Outer.java"))
+        Assert.StartsWith(" >   14", Line(f, 14))
+        Assert.Equal(13, Lines(f).SelectedIndex)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StoredBreakpointListMarksItsLines()
+        Dim f As Form2 = OpenOnFile()
+        Arrive(&H7E, 0, 5, 4, AscW("2"), AscW("4"), &H7E, &H7E, 0, 8, 4, AscW("6"), AscW("5"), AscW("5"), AscW("3"), AscW("5"), &H7E)
+        WaitFor(Function() Line(f, 8).StartsWith("*"))
+        Assert.StartsWith(" ", Line(f, 7))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MemoryImageShowsTheFieldsAndTheirValues()
+        Dim f As Form2 = OpenOnFile()
+        ' Image size 256, the zero byte escaped as a run of one; then four chunks of 64, mostly runs.
+        Arrive(&H7E, 0, 5, 3, 1, &H7D, 1 Xor &H20, &H7E)
+        Arrive(&H7E, 0, &H43, 2, 3, 7, &H7D, 62 Xor &H20, &H7E)
+        For chunk As Integer = 2 To 4
+            Arrive(&H7E, 0, &H43, 2, &H7D, 64 Xor &H20, &H7E)
+        Next
+        WaitFor(Function() Texts(f.JTasks1.Controls(0)) <> "")
+        Assert.Equal("DEBUGGER(PC = 0()LOCATION = ()demo.Blink.count(ADDRESS = 0()VALUE = 3())demo.Outer.level(ADDRESS = 1()VALUE = 7()))", Texts(f.JTasks1.Controls(0)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DebugTextShowsInTheImmediateWindowAndFramesSurviveSplitsAndOverflow()
+        Dim f As Form2 = OpenOnFile()
+        ' "a~b": the 7E in the data is escaped. The frame comes in two reads.
+        Arrive(&H7E, 0, 6, 5, AscW("a"), &H7D)
+        WaitFor(Function() True)
+        Arrive(&H7E Xor &H20, AscW("b"), &H7E)
+        WaitFor(Function() f.JTasks1.Controls(1).Text.Contains("a~b"))
+        ' A frame longer than the buffer is dropped; the next one still arrives.
+        Dim oversized(1100) As Byte
+        For i As Integer = 0 To 1100
+            oversized(i) = AscW("x")
+        Next
+        Arrive(&H7E, 4, &H53, 5)
+        Arrive(oversized)
+        Arrive(&H7E, &H7E, 0, 4, 5, AscW("z"), &H7E)
+        WaitFor(Function() f.JTasks1.Controls(1).Text.Contains("z"))
+        Assert.DoesNotContain("x", f.JTasks1.Controls(1).Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub OptionsReadTheShippedSettings()
+        Dim options As New ApplicationOptions
+        Assert.Equal(New String() {zApp.AppPath() & "\..\stubs\example\", Nothing}, options.getSourcePath())
+        Assert.Equal(5, options.getComm())
+        Assert.Equal(57600, options.getBaud())
+    End Sub
+End Class
