@@ -31,10 +31,13 @@ Public Class ProgramTests
         Dim link As Process = Nothing
         Dim far As rs232 = FarEnd(5, link)
         Dim f As Form2 = OpenWindow("")
-        Assert.True(f.OpenDebugPackage(Example))
-        Assert.Equal("g", ReadUntil(far, "g"))
-        link.Kill()
-        f.Close()
+        Try
+            Assert.True(f.OpenDebugPackage(Example))
+            Assert.Equal("g", ReadUntil(far, "g"))
+        Finally
+            link.Kill()
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -42,14 +45,17 @@ Public Class ProgramTests
         Dim link As Process = Nothing
         Dim far As rs232 = FarEnd(5, link)
         Dim f As Form2 = OpenWindow(Example)
-        ToggleBreakPoint(f, 3)
-        ToggleBreakPoint(f, 8)
-        Assert.StartsWith("*     8", Line(f, 8))
-        ToggleBreakPoint(f, 8)
-        Assert.StartsWith("      8", Line(f, 8))
-        Assert.Equal("g24a24d", ReadUntil(far, "24d"))
-        link.Kill()
-        f.Close()
+        Try
+            ToggleBreakPoint(f, 3)
+            ToggleBreakPoint(f, 8)
+            Assert.StartsWith("*     8", Line(f, 8))
+            ToggleBreakPoint(f, 8)
+            Assert.StartsWith("      8", Line(f, 8))
+            Assert.Equal("g24a24d", ReadUntil(far, "24d"))
+        Finally
+            link.Kill()
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -104,6 +110,32 @@ Public Class ProgramTests
         WaitFor(Function() f.JTasks1.Controls(1).Text.Contains("z"))
         Assert.DoesNotContain("x", f.JTasks1.Controls(1).Text)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DebugsTheExampleOnTheDeviceStandIn()
+        Dim stubs As String = zApp.AppPath().Replace("\", "/") & "/../stubs/"
+        Dim device As Process = Socat(5, "EXEC:""mono " & stubs & "uVM/bin/Debug/net48/uVM.exe " & stubs & "example/blink.uvm""")
+        Dim f As Form2 = OpenWindow(Example)
+        Try
+            ' Step Into runs line 7, which the device counts in memory byte 0, and stops at line 8.
+            zApp.debugger.wire.addBreakpoint(24)
+            Click(f, f.StepInto)
+            WaitFor(Function() Line(f, 8).StartsWith(" >"))
+            WaitFor(Function() Texts(f.JTasks1.Controls(0)).Contains("demo.Blink.count(ADDRESS = 0()VALUE = 1())"))
+            Assert.Contains("uVM stopped at pc 24", f.JTasks1.Controls(1).Text)
+            ' The breakpoint stored in the device shows when the list is asked for, as opening asks.
+            zApp.debugger.wire.getBreakpoints()
+            WaitFor(Function() Line(f, 8).StartsWith("*>"))
+            ' Run stops at the breakpoint set from the editor.
+            ToggleBreakPoint(f, 9)
+            Click(f, f.Play)
+            WaitFor(Function() Line(f, 9).StartsWith("*>"))
+            Assert.Contains("VALUE = 2", Texts(f.JTasks1.Controls(0)))
+        Finally
+            device.Kill()
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
