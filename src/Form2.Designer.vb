@@ -18,6 +18,7 @@ Partial Public Class Form2
     Friend WithEvents StepInto As System.Windows.Forms.ToolBarButton
     Friend WithEvents StepOut As System.Windows.Forms.ToolBarButton
     Friend WithEvents StepOver As System.Windows.Forms.ToolBarButton
+    Friend WithEvents Options As System.Windows.Forms.ToolBarButton
     Friend WithEvents Pause As System.Windows.Forms.ToolBarButton
     Friend WithEvents StopRun As System.Windows.Forms.ToolBarButton
     Friend WithEvents JProject1 As com.lornedex.uVMStudio.editor.JProject
@@ -58,6 +59,7 @@ Partial Public Class Form2
         Me.StepInto = New System.Windows.Forms.ToolBarButton
         Me.StepOver = New System.Windows.Forms.ToolBarButton
         Me.StepOut = New System.Windows.Forms.ToolBarButton
+        Me.Options = New System.Windows.Forms.ToolBarButton
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.JProject1 = New com.lornedex.uVMStudio.editor.JProject
@@ -119,7 +121,7 @@ Partial Public Class Form2
         'ToolBar1
         '
         Me.ToolBar1.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
-        Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.Open, Me.ToolBarButton11, Me.Play, Me.Pause, Me.StopRun, Me.ToolBarButton4, Me.StepInto, Me.StepOver, Me.StepOut})
+        Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.Open, Me.ToolBarButton11, Me.Play, Me.Pause, Me.StopRun, Me.ToolBarButton4, Me.StepInto, Me.StepOver, Me.StepOut, Me.Options})
         Me.ToolBar1.DropDownArrows = True
         Me.ToolBar1.ImageList = Me.ImageList1
         Me.ToolBar1.Name = "ToolBar1"
@@ -162,6 +164,11 @@ Partial Public Class Form2
         'StepOut
         '
         Me.StepOut.ImageIndex = 5
+        '
+        'Options
+        '
+        Me.Options.ImageIndex = 7
+        Me.Options.ToolTipText = "Options"
         '
         'ImageList1
         '

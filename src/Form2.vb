@@ -11,8 +11,11 @@ Partial Public Class Form2
     End Sub
 
     Dim startupPackage As String
+    Friend guiState As New guiStateModel
 
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        guiState.constructor(Me)
+        guiState.doEnables()
         ' setStartupPackage must run before the form loads. An empty package name skips opening a
         ' package at startup.
         If Not startupPackage.Equals("") Then
@@ -27,7 +30,8 @@ Partial Public Class Form2
         Text = "uVMStudio [" & package & "]"
     End Sub
     Public Function OpenDebugPackage(ByVal package As String) As Boolean
-        Return zApp.loadDebugProject(package, Me)
+        OpenDebugPackage = zApp.loadDebugProject(package, Me)
+        If OpenDebugPackage Then guiState.openProject = True : guiState.doEnables()
     End Function
 
     '' TOOLBAR
@@ -49,22 +53,34 @@ Partial Public Class Form2
         End If
         If e.Button Is Play Then
             zApp.debugger.wire.run()
+            guiState.Running = True : guiState.Paused = False
         End If
         If e.Button Is Pause Then
             zApp.debugger.wire.pause()
+            guiState.Paused = True
         End If
         If e.Button Is StopRun Then
+            ' The uVM has no end command: it is paused, and debugging is no longer running.
+            zApp.debugger.wire.pause()
+            guiState.Running = False : guiState.Paused = False
         End If
         If e.Button Is StepInto Then
             Console.WriteLine("singleStep")
             zApp.debugger.wire.singleStep()
+            guiState.Running = True : guiState.Paused = True
         End If
         If e.Button Is StepOut Then
             zApp.debugger.wire.stepOut()
+            guiState.Running = True : guiState.Paused = True
         End If
         If e.Button Is StepOver Then
             zApp.debugger.wire.stepOver()
+            guiState.Running = True : guiState.Paused = True
         End If
+        If e.Button Is Options Then
+            frmOptions.DefInstance.ShowDialog()
+        End If
+        guiState.doEnables()
     End Sub
 
     Private Sub tmrRS232_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrRS232.Tick

@@ -132,6 +132,7 @@ NoExist: On Error GoTo 0 : Return False
             If i > 0 Then filename = Microsoft.VisualBasic.Left(filename, i - 1)
             Call project.setCurrentSourceLine(filename, Lineno)
         End If
+        gui.guiState.Paused = True : gui.guiState.doEnables()
     End Sub
 
 

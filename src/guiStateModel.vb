@@ -57,7 +57,7 @@ Friend Class guiStateModel
 
     Public WriteOnly Property compiled() As Boolean
         Set(ByVal Value As Boolean)
-            
+            myCompiled = Value
         End Set
     End Property
 
@@ -215,7 +215,13 @@ Friend Class guiStateModel
     End Function
 
     Public Sub doEnables()
-
+        myForm.Open.Enabled = enableFileOpen()
+        myForm.Play.Enabled = enableRun()
+        myForm.Pause.Enabled = enablePause()
+        myForm.StopRun.Enabled = enableEnd()
+        myForm.StepInto.Enabled = enableStep()
+        myForm.StepOver.Enabled = enableStepOver()
+        myForm.StepOut.Enabled = enableStepOver()
     End Sub
 
 End Class

@@ -1,5 +1,6 @@
 Imports System.Diagnostics
 Imports System.IO
+Imports System.Linq
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
@@ -121,6 +122,19 @@ Friend Module Ui
                 End Function)
         Return s
     End Function
+
+    ' When the next modal dialog shows, hands it to the handler, as a user answers it.
+    Public Sub Answer(ByVal handler As Action(Of Form))
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(d) d.Modal AndAlso d.Visible)
+                               If dialog IsNot Nothing Then
+                                   t.Stop()
+                                   handler(dialog)
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
 
     ' Polls the link as the window's timer does until the condition holds, for 10 seconds at most.
     Public Sub WaitFor(ByVal condition As Func(Of Boolean))
