@@ -5,8 +5,10 @@ Friend Class ApplicationOptions
 
     Private Sub Class_Initialize_Renamed()
         myXML = New XmlDocument
-        ' A missing or malformed file makes New throw.
-        myXML.Load(AppPath() & "\uVM-Studio.xml")
+        ' The document that save stored, when there is one. Else the file: a missing or malformed
+        ' file makes New throw.
+        Dim saved As String = GetSetting("uVMStudio", "options", "options")
+        If saved <> "" Then myXML.LoadXml(saved) Else myXML.Load(AppPath() & "\uVM-Studio.xml")
     End Sub
 
     Public Sub New()
@@ -54,9 +56,20 @@ Friend Class ApplicationOptions
         myXML.DocumentElement.SelectSingleNode("//BAUD").FirstChild.Value = baud
     End Function
 
+    ''' <summary>
+    ''' Replaces the SOURCEPATH list; like setComm, only in memory until save is called.
+    ''' </summary>
+    Public Sub setSourcePath(ByVal paths As System.Collections.IEnumerable)
+        Dim list As Xml.XmlNode = myXML.DocumentElement.SelectSingleNode("//SOURCEPATH")
+        list.RemoveAll()
+        For Each path As String In paths
+            list.AppendChild(myXML.CreateElement("PATH")).InnerText = path
+        Next
+    End Sub
+
     Public Sub save()
-        ' Stores the whole document in the per-user VB settings under uVMStudio/options. The XML
-        ' file loaded at start is not rewritten.
+        ' Stores the whole document in the per-user VB settings under uVMStudio/options, which New
+        ' reads back. The XML file loaded at start is not rewritten.
         SaveSetting("uVMStudio", "options", "options", myXML.OuterXml)
     End Sub
 End Class

@@ -51,18 +51,29 @@ Friend Class frmOptions
 
 	Private Sub btnDown_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDown.Click
 		If lstIncludes.SelectedIndex < lstIncludes.Items.Count - 1 Then
-
+			If lstIncludes.SelectedIndex <> -1 Then moveInclude(1)
 		End If
+	End Sub
+
+	' Moves the selected path by offset places and keeps it selected.
+	Private Sub moveInclude(ByVal offset As Integer)
+		Dim i As Integer = lstIncludes.SelectedIndex
+		Dim path As Object = lstIncludes.Items(i)
+		lstIncludes.Items.RemoveAt(i)
+		lstIncludes.Items.Insert(i + offset, path)
+		lstIncludes.SelectedIndex = i + offset
 	End Sub
 	
 	Private Sub btnOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOK.Click
         zApp.options.setBaud(lstBaud.Text)
-        zApp.options.setComm(lstCOMM.Text)
+        ' The port is stored as its number: "COM3" gives "3".
+        zApp.options.setComm(Mid(lstCOMM.Text, 4))
+        zApp.options.setSourcePath(lstIncludes.Items)
 
         If zApp.debugger IsNot Nothing Then
-            ' The link is reopened only while a debugger exists, using the same text values just
-            ' stored in options.
-            zApp.debugger.wire.openComm(lstCOMM.Text, lstBaud.Text)
+            ' The link is reopened only while a debugger exists, with the values just stored in
+            ' options.
+            zApp.debugger.wire.openComm(zApp.options.getBaud(), zApp.options.getComm())
         End If
         ' Saving comes after the reopen, so if openComm throws, the new values stay unsaved and
         ' the dialog stays open.
@@ -72,8 +83,12 @@ Friend Class frmOptions
     
     Private Sub btnUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnUp.Click
         If lstIncludes.SelectedIndex > 0 Then
-
+            moveInclude(-1)
         End If
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+        Close()
     End Sub
 
     Private Sub frmOptions_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -88,7 +103,7 @@ Friend Class frmOptions
         lstCOMM.Items.Add("COM7")
         lstCOMM.Items.Add("COM8")
         lstCOMM.Items.Add("COM9")
-        selectMatch(lstCOMM, zApp.options.getComm())
+        selectMatch(lstCOMM, "COM" & zApp.options.getComm())
 
         lstBaud.Items.Add("2400")
         lstBaud.Items.Add("4800")
@@ -99,16 +114,22 @@ Friend Class frmOptions
         lstBaud.Items.Add("57600")
         lstBaud.Items.Add("115200")
         selectMatch(lstBaud, zApp.options.getBaud)
+
+        For Each path As String In zApp.options.getSourcePath()
+            ' The last slot is empty.
+            If path IsNot Nothing Then lstIncludes.Items.Add(path)
+        Next
     End Sub
 
     Private Sub selectMatch(ByRef lst As ComboBox, ByRef match As String)
         Dim x As Integer
         For x = 0 To lst.Items.Count - 1
+            If lst.Items(x) = match Then lst.SelectedIndex = x
         Next
     End Sub
     Private Sub lstIncludes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstIncludes.SelectedIndexChanged
         If lstIncludes.SelectedIndex <> -1 Then
-
+            lblInclude.Text = lstIncludes.SelectedItem
         End If
     End Sub
 	

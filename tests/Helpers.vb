@@ -105,6 +105,7 @@ Friend Module Ui
 
     ' A socat pty pair: the program's COM<port> and the far end COM6, opened here.
     Public Function FarEnd(ByVal port As Integer, ByRef link As Process) As rs232
+        File.Delete("COM6")
         link = Socat(port, "pty,raw,echo=0,link=COM6")
         WaitFor(Function() File.Exists("COM6"))
         Dim far As New rs232
@@ -134,6 +135,14 @@ Friend Module Ui
                                End If
                            End Sub
         t.Start()
+    End Sub
+
+    ' Types into the dialog's text box, where it has one, and clicks its first button: OK, or Yes.
+    Public Sub Accept(ByVal dialog As Form, ByVal typed As String)
+        For Each box As TextBox In dialog.Controls.OfType(Of TextBox)()
+            box.Text = typed
+        Next
+        dialog.Controls.OfType(Of Button)().First().PerformClick()
     End Sub
 
     ' Polls the link as the window's timer does until the condition holds, for 10 seconds at most.
