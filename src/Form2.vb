@@ -79,6 +79,8 @@ Partial Public Class Form2
         End If
         If e.Button Is Options Then
             frmOptions.DefInstance.ShowDialog()
+            ' Disposed, so the next opening loads the settings afresh rather than adding to its lists.
+            frmOptions.DefInstance.Dispose()
         End If
         guiState.doEnables()
     End Sub

@@ -69,7 +69,8 @@ Public Class ToolbarTests
                    dialog.Close()
                End Sub)
         Click(f, f.Options)
-        Assert.Same(frmOptions.DefInstance, shown)
+        Assert.IsType(Of frmOptions)(shown)
+        Assert.True(shown.IsDisposed)
         f.Close()
     End Sub
 End Class
