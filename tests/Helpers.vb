@@ -103,15 +103,22 @@ Friend Module Ui
         Return p
     End Function
 
-    ' A socat pty pair: the program's COM<port> and the far end COM6, opened here.
-    Public Function FarEnd(ByVal port As Integer, ByRef link As Process) As rs232
+    ' Runs the test with a window on package and a socat pty pair: the program's COM<port>, and
+    ' the far end COM6, which the test reads.
+    Public Sub WithFarEnd(ByVal port As Integer, ByVal package As String, ByVal test As Action(Of Form2, rs232))
         File.Delete("COM6")
-        link = Socat(port, "pty,raw,echo=0,link=COM6")
+        Dim link As Process = Socat(port, "pty,raw,echo=0,link=COM6")
         WaitFor(Function() File.Exists("COM6"))
         Dim far As New rs232
         far.Open(6, 57600, 8, rs232.DataParity.Parity_None, rs232.DataStopBit.StopBit_1, 0)
-        Return far
-    End Function
+        Dim f As Form2 = OpenWindow(package)
+        Try
+            test(f, far)
+        Finally
+            link.Kill()
+            f.Close()
+        End Try
+    End Sub
 
     ' Reads at the far end until the text received ends with last.
     Public Function ReadUntil(ByVal far As rs232, ByVal last As String) As String

@@ -1,8 +1,6 @@
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Linq
 Imports com.lornedex.uVMStudio
-Imports LornedexDebugger
 Imports Xunit
 
 ' The Options dialog through its own handlers, and the settings it keeps.
@@ -20,26 +18,20 @@ Public Class OptionsTests
     <Fact>
     Public Sub DebugChannelShowsTheSettingsAndOkAppliesAndSavesThem()
         File.Delete("COM5")
-        Dim link As Process = Nothing
-        Dim far As rs232 = FarEnd(3, link)
-        Dim f As Form2 = OpenWindow(Example)
-        Dim d As frmOptions = frmOptions.DefInstance
-        Try
-            d.Show()
-            Assert.Equal("COM5", d.lstCOMM.Text)
-            Assert.Equal("57600", d.lstBaud.Text)
-            d.lstCOMM.SelectedItem = "COM3"
-            d.lstBaud.SelectedItem = "9600"
-            d.btnOK.PerformClick()
-            Dim saved As New ApplicationOptions
-            Assert.Equal(3, saved.getComm())
-            Assert.Equal(9600, saved.getBaud())
-            Click(f, f.Play)
-            Assert.Equal("r", ReadUntil(far, "r"))
-        Finally
-            link.Kill()
-            f.Close()
-        End Try
+        WithFarEnd(3, Example, Sub(f, far)
+                                   Dim d As frmOptions = frmOptions.DefInstance
+                                   d.Show()
+                                   Assert.Equal("COM5", d.lstCOMM.Text)
+                                   Assert.Equal("57600", d.lstBaud.Text)
+                                   d.lstCOMM.SelectedItem = "COM3"
+                                   d.lstBaud.SelectedItem = "9600"
+                                   d.btnOK.PerformClick()
+                                   Dim saved As New ApplicationOptions
+                                   Assert.Equal(3, saved.getComm())
+                                   Assert.Equal(9600, saved.getBaud())
+                                   Click(f, f.Play)
+                                   Assert.Equal("r", ReadUntil(far, "r"))
+                               End Sub)
     End Sub
 
     <Fact>

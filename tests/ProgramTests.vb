@@ -1,7 +1,6 @@
 Imports System.Diagnostics
 Imports System.Windows.Forms
 Imports com.lornedex.uVMStudio
-Imports LornedexDebugger
 Imports Xunit
 
 ' The main window's jobs, through Form2 and the parts it joins.
@@ -28,34 +27,22 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub OpeningAPackageOpensTheLinkAndAsksForTheStoredBreakpoints()
-        Dim link As Process = Nothing
-        Dim far As rs232 = FarEnd(5, link)
-        Dim f As Form2 = OpenWindow("")
-        Try
-            Assert.True(f.OpenDebugPackage(Example))
-            Assert.Equal("g", ReadUntil(far, "g"))
-        Finally
-            link.Kill()
-            f.Close()
-        End Try
+        WithFarEnd(5, "", Sub(f, far)
+                              Assert.True(f.OpenDebugPackage(Example))
+                              Assert.Equal("g", ReadUntil(far, "g"))
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub ToggledBreakPointGoesToTheUvmWhereTheLineHasCode()
-        Dim link As Process = Nothing
-        Dim far As rs232 = FarEnd(5, link)
-        Dim f As Form2 = OpenWindow(Example)
-        Try
-            ToggleBreakPoint(f, 3)
-            ToggleBreakPoint(f, 8)
-            Assert.StartsWith("*     8", Line(f, 8))
-            ToggleBreakPoint(f, 8)
-            Assert.StartsWith("      8", Line(f, 8))
-            Assert.Equal("g24a24d", ReadUntil(far, "24d"))
-        Finally
-            link.Kill()
-            f.Close()
-        End Try
+        WithFarEnd(5, Example, Sub(f, far)
+                                   ToggleBreakPoint(f, 3)
+                                   ToggleBreakPoint(f, 8)
+                                   Assert.StartsWith("*     8", Line(f, 8))
+                                   ToggleBreakPoint(f, 8)
+                                   Assert.StartsWith("      8", Line(f, 8))
+                                   Assert.Equal("g24a24d", ReadUntil(far, "24d"))
+                               End Sub)
     End Sub
 
     <Fact>

@@ -1,7 +1,5 @@
-Imports System.Diagnostics
 Imports System.Windows.Forms
 Imports com.lornedex.uVMStudio
-Imports LornedexDebugger
 Imports Xunit
 
 ' The toolbar: its commands to the uVM, and the buttons that guiStateModel enables.
@@ -41,23 +39,17 @@ Public Class ToolbarTests
 
     <Fact>
     Public Sub CommandsGoToTheUvmAndEndLetsRunStartAgain()
-        Dim link As Process = Nothing
-        Dim far As rs232 = FarEnd(5, link)
-        Dim f As Form2 = OpenWindow(Example)
-        Try
-            Click(f, f.Play)
-            Click(f, f.Pause)
-            Click(f, f.Play)
-            Click(f, f.StopRun)
-            Assert.True(f.Play.Enabled)
-            Click(f, f.StepInto)
-            Click(f, f.StepOver)
-            Click(f, f.StepOut)
-            Assert.Equal("grprpsou", ReadUntil(far, "sou"))
-        Finally
-            link.Kill()
-            f.Close()
-        End Try
+        WithFarEnd(5, Example, Sub(f, far)
+                                   Click(f, f.Play)
+                                   Click(f, f.Pause)
+                                   Click(f, f.Play)
+                                   Click(f, f.StopRun)
+                                   Assert.True(f.Play.Enabled)
+                                   Click(f, f.StepInto)
+                                   Click(f, f.StepOver)
+                                   Click(f, f.StepOut)
+                                   Assert.Equal("grprpsou", ReadUntil(far, "sou"))
+                               End Sub)
     End Sub
 
     <Fact>
