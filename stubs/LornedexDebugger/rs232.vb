@@ -17,16 +17,19 @@ Public Class rs232
     ' The bytes that the last Read moved out of the queue.
     Public InputStream As Byte() = New Byte() {}
 
-    Private port As FileStream
+    ' Reading and writing each have their own stream: a FileStream shared by the reading thread
+    ' and the writer loses or repeats buffered bytes.
+    Private port, input As FileStream
     Private arrived As New Queue(Of Byte)
 
     ' Throws when COM<port> can't be opened. An open link is closed first.
     Public Sub Open(ByVal portNumber As Integer, ByVal baud As Integer, ByVal dataBits As Integer, ByVal parity As DataParity, ByVal stopBits As DataStopBit, ByVal bufferSize As Integer)
         Close()
-        port = New FileStream("COM" & portNumber, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        port = New FileStream("COM" & portNumber, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+        input = New FileStream("COM" & portNumber, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
         Dim reader As New Thread(AddressOf receive)
         reader.IsBackground = True
-        reader.Start(port)
+        reader.Start(input)
     End Sub
 
     Private Sub receive(ByVal stream As Object)
@@ -65,7 +68,7 @@ Public Class rs232
     End Function
 
     Public Sub Close()
-        If port IsNot Nothing Then port.Close()
+        If port IsNot Nothing Then port.Close() : input.Close()
         port = Nothing
     End Sub
 End Class
