@@ -41,7 +41,10 @@ Public Class ProgramTests
                                    Assert.StartsWith("*     8", Line(f, 8))
                                    ToggleBreakPoint(f, 8)
                                    Assert.StartsWith("      8", Line(f, 8))
-                                   Assert.Equal("g24a24d", ReadUntil(far, "24d"))
+                                   ' A line of the nested class Outer$Inner, in Outer's source.
+                                   CType(f.JProject1.Controls(0), TreeView).SelectedNode = CType(f.JProject1.Controls(0), TreeView).Nodes(0).Nodes(1)
+                                   ToggleBreakPoint(f, 14)
+                                   Assert.Equal("g24a24d72a", ReadUntil(far, "72a"))
                                End Sub)
     End Sub
 

@@ -35,10 +35,10 @@ Public Class LornedexDebugger
         Return CType(best.ParentNode, XmlElement).GetAttribute("NAME") & "." & best.GetAttribute("NO")
     End Function
 
-    ' 0 where the line has no code.
+    ' The PC of the line in className or a class nested in it (className$...); 0 where the line has no code.
     Public Function getPCLocation(ByVal className As String, ByVal line As Integer) As Integer
         For Each l As XmlElement In package.SelectNodes("/UVM/CLASS/LINE")
-            If CType(l.ParentNode, XmlElement).GetAttribute("NAME") = className AndAlso CInt(l.GetAttribute("NO")) = line Then
+            If (CType(l.ParentNode, XmlElement).GetAttribute("NAME") & "$").StartsWith(className & "$") AndAlso CInt(l.GetAttribute("NO")) = line Then
                 Return CInt(l.GetAttribute("PC"))
             End If
         Next
