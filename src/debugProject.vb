@@ -42,6 +42,8 @@ Failure:
             i = InStrRev(line, ".")
             lineNo = CInt(Microsoft.VisualBasic.Right(line, Len(line) - i))
             filename = Microsoft.VisualBasic.Left(line, i - 1)
+            i = InStr(filename, "$")
+            If i > 0 Then filename = Microsoft.VisualBasic.Left(filename, i - 1)
             Call project.setCurrentBreakPoint(filename, lineNo)
         End If
     End Sub
