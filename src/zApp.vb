@@ -7,11 +7,12 @@ Class zApp
 
     Public Shared Function loadDebugProject(ByRef fileneme As String, ByRef frm As Form2) As Boolean
         Try
-            ' Set before the constructor runs, so it stays non-Nothing even when loading fails.
+            ' Set before the constructor runs; a failed load sets it back to Nothing.
             debugger = New debugProject
             debugger.constructor(fileneme, frm)
             Return True
         Catch
+            debugger = Nothing
             Return False
         End Try
     End Function
