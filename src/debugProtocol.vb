@@ -84,9 +84,7 @@ Friend Class debugProtocol
         Dim comm As rs232 = getComm()
         If comm IsNot Nothing Then
             Try
-                ' The port is read through the field. The local only confirms the port is open or
-                ' was just reopened.
-                dataArrived(myMSComm)
+                dataArrived(comm)
             Catch e As Exception
                 ' Only exceptions whose text contains "Unknown" close the port, and the next
                 ' getComm then tries to reopen it. All other exceptions are ignored.
@@ -195,16 +193,14 @@ Failure1:
     Private Function getFrameSize() As Integer
         ' Big-endian length that counts the length and code bytes too. Example: bytes 0 and 8 give
         ' 8, which is 5 data bytes.
-        Dim total As Integer = 256 * frame(FRAME_LEN_MSB) + frame(FRAME_LEN_LSB)
-        Return total
+        Return 256 * frame(FRAME_LEN_MSB) + frame(FRAME_LEN_LSB)
     End Function
 
     Public Function dataArrived(ByVal comm As rs232) As Boolean
         ' The value returned by Read is used as the byte count. Zero makes the loop run no times.
-        Dim dtStart As Object = comm.Read(0)
         Dim rawInStream, i, nbytes As Integer
 
-        nbytes = CInt(dtStart - 1)
+        nbytes = comm.Read(0) - 1
         For i = 0 To nbytes
             'Generates a character that is the first byte
             rawInStream = comm.InputStream(i)
@@ -266,7 +262,7 @@ Failure1:
         If image Is Nothing OrElse startIndex < 0 Then Exit Sub
         For i = 0 To &H3F
             If startIndex + i > UBound(image) Then Exit For
-            image(startIndex + i) = frame(3 + i)
+            image(startIndex + i) = frame(FRAME_DATA + i)
         Next
     End Sub
 
