@@ -18,12 +18,7 @@ Friend Class debugProject
     ''' </summary>
     Public Sub dumpImage(ByRef image() As Integer, ByRef pc As Integer)
         On Error GoTo Failure
-        Dim start As Date
-        Dim elapsed As TimeSpan
-
-        start = Date.Now
         view.RefreshXML(session.getDebuggerXML(image, pc))
-        elapsed = Date.Now.Subtract(start)
         Exit Sub
 Failure:
         On Error GoTo 0
@@ -72,9 +67,9 @@ Exception1:
         Return source & ".key"
     End Function
 
-    Private Function breakspointsContain(ByRef breakspoints As Collection, ByRef sourceline As Integer) As Boolean
+    Private Function breakpointsContain(ByRef classBreakpoints As Collection, ByRef sourceline As Integer) As Boolean
         Dim b As uVMBreakPoint
-        On Error GoTo NoExist : b = breakspoints(createLineKey(sourceline)) : Return True
+        On Error GoTo NoExist : b = classBreakpoints(createLineKey(sourceline)) : Return True
 NoExist: On Error GoTo 0 : Return False
     End Function
 
