@@ -5,11 +5,11 @@ Class zApp
     Public Shared options As New ApplicationOptions
     Public Shared debugger As debugProject
 
-    Public Shared Function loadDebugProject(ByRef fileneme As String, ByRef frm As Form2) As Boolean
+    Public Shared Function loadDebugProject(ByRef filename As String, ByRef frm As Form2) As Boolean
         Try
             ' Set before the constructor runs; a failed load sets it back to Nothing.
             debugger = New debugProject
-            debugger.constructor(fileneme, frm)
+            debugger.constructor(filename, frm)
             Return True
         Catch
             debugger = Nothing
@@ -27,7 +27,7 @@ Class zApp
 
         s = Assembly.GetExecutingAssembly.Location.Replace("/", "\")
 
-        Dim i As Long
+        Dim i As Integer
 
         ' Cut at \bin\: C:\p\bin\Debug\a.exe gives C:\p. Otherwise the exe's folder, without a
         ' trailing backslash.
@@ -38,7 +38,7 @@ Class zApp
             i = s.LastIndexOf("\")
         End If
 
-        s = Left(s, CInt(i))
+        s = Left(s, i)
 
         Return s
 
