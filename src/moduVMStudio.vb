@@ -75,17 +75,15 @@ Module moduVMStudio
     Public globalSourceOffset As Int32
     Public globalCurrentSourcePosition As Int32
 
-    Private myKeyCOunter As Integer
+    Private myKeyCounter As Integer
 
     ''' <summary>
     ''' The counter lives only in the module and starts at zero each run, so the first call returns
     ''' "1key", then "2key", and keys repeat across process starts.
     ''' </summary>
     Function getUniqueKey() As String
-        myKeyCOunter = myKeyCOunter + 1
-        Dim temp As String = myKeyCOunter.ToString
-        temp = temp & "key"
-        getUniqueKey = temp
+        myKeyCounter = myKeyCounter + 1
+        getUniqueKey = myKeyCounter & "key"
         Exit Function
     End Function
 
@@ -192,7 +190,6 @@ Module moduVMStudio
     Function readFileAsString(ByRef filename As String, Optional ByRef include As Object = Nothing) As String
 
         Dim strLine As String
-        Dim realPath As String = getPath(filename)
         Dim file As Int32
 
         file = FreeFile() 'Return first unused FileNumber
@@ -227,18 +224,18 @@ Module moduVMStudio
 
         'Combinatorial logic
 
-        Dim Ileng As Short
+        Dim i As Short
 
-        For Ileng = Len(filename) To 1 Step -1
+        For i = Len(filename) To 1 Step -1
 
-            If Mid(filename, Ileng, 1) = "\" Then
-                removePath = Right(filename, Len(filename) - Ileng)
+            If Mid(filename, i, 1) = "\" Then
+                removePath = Right(filename, Len(filename) - i)
 
                 Exit For
             End If
         Next
 
-        If Ileng = 0 Then removePath = filename
+        If i = 0 Then removePath = filename
 
     End Function
 
