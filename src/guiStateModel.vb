@@ -69,12 +69,9 @@ Friend Class guiStateModel
         myForm = f
         myRunning = False
         myopenProject = False
-        myRunning = False
         myPaused = False
-        myopenProject = False
         myDefaultScriptSelected = True
         myDefaultScriptEmpty = True
-        myRunning = False
         myCompiled = True
     End Sub
 
