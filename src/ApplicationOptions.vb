@@ -41,7 +41,7 @@ Friend Class ApplicationOptions
     End Function
 
     Public Function getBaud() As Integer
-        Dim baudSetting As Object = myXML.DocumentElement.SelectSingleNode("//BAUD").FirstChild.Value
+        Dim baudSetting As String = myXML.DocumentElement.SelectSingleNode("//BAUD").FirstChild.Value
         Return CInt(Val(baudSetting))
     End Function
 
