@@ -299,7 +299,7 @@ Failure1:
                 End If
 
             Case CODE_DEBUG
-                parent.debugDataArrived((getFrameDataString))
+                parent.debugDataArrived(getFrameDataString)
         End Select
     End Sub
 End Class
