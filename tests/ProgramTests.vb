@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports com.lornedex.uVMStudio
 Imports Xunit
 
-' The main window's jobs, through Form2 and the parts it joins.
+' What the main window does, through Form2 and the parts it joins.
 <Collection("uVM")>
 Public Class ProgramTests
 
