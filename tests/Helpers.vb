@@ -82,6 +82,12 @@ Friend Module Ui
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Lines(f), New Object() {New KeyEventArgs(Keys.F9)})
     End Sub
 
+    ' Chooses the n-th class of the first package in the project tree, as a click does.
+    Public Sub ChooseClass(ByVal f As Form2, ByVal n As Integer)
+        Dim tree As TreeView = CType(f.JProject1.Controls(0), TreeView)
+        tree.SelectedNode = tree.Nodes(0).Nodes(n)
+    End Sub
+
     ' A tree's node texts, each followed by its children in brackets.
     Public Function Texts(ByVal tree As Control) As String
         Return Texts(CType(tree, TreeView).Nodes)

@@ -14,7 +14,7 @@ Public Class ProgramTests
         Assert.Equal("demo(Blink()Outer()Outer$Inner())", Texts(f.JProject1.Controls(0)))
         Assert.EndsWith("Blink.java", f.JSourceEditor1.filename)
         Assert.Equal("      7          while (true) {", Line(f, 7))
-        CType(f.JProject1.Controls(0), TreeView).SelectedNode = CType(f.JProject1.Controls(0), TreeView).Nodes(0).Nodes(1)
+        ChooseClass(f, 1)
         Assert.EndsWith("Outer.java", f.JSourceEditor1.filename)
         Assert.Equal("     14                  Thread.yield();", Line(f, 14))
         f.Close()
@@ -42,7 +42,7 @@ Public Class ProgramTests
                                    ToggleBreakPoint(f, 8)
                                    Assert.StartsWith("      8", Line(f, 8))
                                    ' A line of the nested class Outer$Inner, in Outer's source.
-                                   CType(f.JProject1.Controls(0), TreeView).SelectedNode = CType(f.JProject1.Controls(0), TreeView).Nodes(0).Nodes(1)
+                                   ChooseClass(f, 1)
                                    ToggleBreakPoint(f, 14)
                                    Assert.Equal("g24a24d72a", ReadUntil(far, "72a"))
                                End Sub)
